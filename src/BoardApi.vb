@@ -104,7 +104,7 @@ Module BoardApi
     Public Declare Function SN_SetLevels Lib "mid2250" (ByVal Param As Integer, ByVal value As Integer, ByVal board As Integer) As Integer
 
     ' Record commmands
-    Public Declare Function SN_StartRecord Lib "mid2250" (ByRef pszFileName As String, ByVal size As Integer, ByVal breakonrecsize As Integer, ByVal board As Integer) As Integer
+    Public Declare Function SN_StartRecord Lib "mid2250" (ByVal pszFileName As String, ByVal size As Integer, ByVal breakonrecsize As Integer, ByVal board As Integer) As Integer
     Public Declare Function SN_PauseRecord Lib "mid2250" (ByVal board As Integer) As Integer
     Public Declare Function SN_ResumeRecord Lib "mid2250" (ByVal board As Integer) As Integer
     Public Declare Function SN_StopRecord Lib "mid2250" (ByVal board As Integer) As Integer
