@@ -29,8 +29,8 @@ Partial Class Form1
     Friend WithEvents GroupBoxSource As System.Windows.Forms.GroupBox
     Friend WithEvents RadioButtonSVideo As System.Windows.Forms.RadioButton
     Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
-    Friend WithEvents Button1 As System.Windows.Forms.Button
-    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents ButtonGetFrame As System.Windows.Forms.Button
+    Friend WithEvents ButtonOverlay As System.Windows.Forms.Button
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Me.PanelVideoWindow = New System.Windows.Forms.Panel()
         Me.ButtonStartStream = New System.Windows.Forms.Button()
@@ -43,8 +43,8 @@ Partial Class Form1
         Me.GroupBoxSource = New System.Windows.Forms.GroupBox()
         Me.RadioButtonSVideo = New System.Windows.Forms.RadioButton()
         Me.GroupBox2 = New System.Windows.Forms.GroupBox()
-        Me.Button1 = New System.Windows.Forms.Button()
-        Me.Button2 = New System.Windows.Forms.Button()
+        Me.ButtonGetFrame = New System.Windows.Forms.Button()
+        Me.ButtonOverlay = New System.Windows.Forms.Button()
         Me.GroupBoxSource.SuspendLayout()
         Me.GroupBox2.SuspendLayout()
         Me.SuspendLayout()
@@ -129,7 +129,7 @@ Partial Class Form1
         '
         'GroupBox2
         '
-        Me.GroupBox2.Controls.Add(Me.Button1)
+        Me.GroupBox2.Controls.Add(Me.ButtonGetFrame)
         Me.GroupBox2.Location = New System.Drawing.Point(656, 16)
         Me.GroupBox2.Name = "GroupBox2"
         Me.GroupBox2.Size = New System.Drawing.Size(120, 72)
@@ -137,27 +137,27 @@ Partial Class Form1
         Me.GroupBox2.TabStop = False
         Me.GroupBox2.Text = "Frame Test"
         '
-        'Button1
+        'ButtonGetFrame
         '
-        Me.Button1.Location = New System.Drawing.Point(8, 24)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(88, 24)
-        Me.Button1.TabIndex = 12
-        Me.Button1.Text = "GetFrame"
+        Me.ButtonGetFrame.Location = New System.Drawing.Point(8, 24)
+        Me.ButtonGetFrame.Name = "ButtonGetFrame"
+        Me.ButtonGetFrame.Size = New System.Drawing.Size(88, 24)
+        Me.ButtonGetFrame.TabIndex = 12
+        Me.ButtonGetFrame.Text = "GetFrame"
         '
-        'Button2
+        'ButtonOverlay
         '
-        Me.Button2.Location = New System.Drawing.Point(672, 120)
-        Me.Button2.Name = "Button2"
-        Me.Button2.Size = New System.Drawing.Size(80, 32)
-        Me.Button2.TabIndex = 13
-        Me.Button2.Text = "Overlay"
+        Me.ButtonOverlay.Location = New System.Drawing.Point(672, 120)
+        Me.ButtonOverlay.Name = "ButtonOverlay"
+        Me.ButtonOverlay.Size = New System.Drawing.Size(80, 32)
+        Me.ButtonOverlay.TabIndex = 13
+        Me.ButtonOverlay.Text = "Overlay"
         '
         'Form1
         '
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
         Me.ClientSize = New System.Drawing.Size(816, 550)
-        Me.Controls.Add(Me.Button2)
+        Me.Controls.Add(Me.ButtonOverlay)
         Me.Controls.Add(Me.GroupBox2)
         Me.Controls.Add(Me.GroupBoxSource)
         Me.Controls.Add(Me.Label1)

@@ -71,7 +71,7 @@ Public Class Form1
         SN_SetSource(1, 0)
     End Sub
 
-    Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub ButtonGetFrame_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonGetFrame.Click
 
         ' VB sizes arrays by upper bound, so this holds 720*480*3+1 = 1,036,801 bytes, one more
         ' than the siz passed below.
@@ -94,7 +94,7 @@ Public Class Form1
 
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+    Private Sub ButtonOverlay_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonOverlay.Click
         Dim pos As BoardApi.POINT
         Dim txt As BoardApi.OVERLAYTEXT
 

@@ -96,20 +96,20 @@ Public Class Form1Tests
     Public Sub GetFrameSucceedsWhileStreaming()
         Clicking("ButtonStartStream")
         Dim text As String = Nothing
-        Assert.Equal({"SN_GetFrame(1036800, 1, 0) = 0"}, CallsOf(Sub() text = BoxOf("Button1")))
+        Assert.Equal({"SN_GetFrame(1036800, 1, 0) = 0"}, CallsOf(Sub() text = BoxOf("ButtonGetFrame")))
         Assert.Equal("Get Frame succeeded", text)
     End Sub
 
     <Fact>
     Public Sub GetFrameFailsWithoutAStream()
         Dim text As String = Nothing
-        Assert.Equal({"SN_GetFrame(1036800, 1, 0) = -1"}, CallsOf(Sub() text = BoxOf("Button1")))
+        Assert.Equal({"SN_GetFrame(1036800, 1, 0) = -1"}, CallsOf(Sub() text = BoxOf("ButtonGetFrame")))
         Assert.Equal("Get Frame failed", text)
         Assert.True(form.Visible)
     End Sub
 
     <Fact>
     Public Sub OverlayWritesTheTestText()
-        Assert.Equal({"SN_SetOverlayText(0, 10, 10, ""overlay testing"", 1, 1, 0) = 0"}, Clicking("Button2"))
+        Assert.Equal({"SN_SetOverlayText(0, 10, 10, ""overlay testing"", 1, 1, 0) = 0"}, Clicking("ButtonOverlay"))
     End Sub
 End Class
