@@ -21,7 +21,7 @@ Public Class Form1
         SN_SetBoardWindow(PanelVideoWindow.Handle, 0, 0)
 
         ' set video source to composite
-        SN_SetSource(0, 0)
+        SN_SetSource(MID2250_SOURCE.MID2250_SOURCE_COMPOSITE_0, 0)
 
         ' set video standard to NTSC
         SN_SetVidSys(2, 0)
@@ -64,11 +64,11 @@ Public Class Form1
     ''' CheckedChanged fires on uncheck as well, so switching source calls both handlers.
     ''' </summary>
     Private Sub RadioButtonComp_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonComp.CheckedChanged
-        SN_SetSource(0, 0)
+        SN_SetSource(MID2250_SOURCE.MID2250_SOURCE_COMPOSITE_0, 0)
     End Sub
 
     Private Sub RadioButtonSVideo_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonSVideo.CheckedChanged
-        SN_SetSource(1, 0)
+        SN_SetSource(MID2250_SOURCE.MID2250_SOURCE_SVIDEO_0, 0)
     End Sub
 
     Private Sub ButtonGetFrame_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonGetFrame.Click
