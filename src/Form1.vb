@@ -44,16 +44,15 @@ Public Class Form1
 
     Private Sub ButtonStartRec_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonStartRec.Click
 
-        Dim ret As Integer
         ' Label1 shows this same path, so change both together.
         Dim filename As String = "c:\\testvb.mpg"
 
-        ret = SN_StartRecord(filename, 0, 0, 0)
+        SN_StartRecord(filename, 0, 0, 0)
 
     End Sub
 
     Private Sub ButtonStopRec_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonStopRec.Click
-        Dim ret As Integer = SN_StopRecord(0)
+        SN_StopRecord(0)
     End Sub
 
     Private Sub PanelVideoWindow_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PanelVideoWindow.Paint
