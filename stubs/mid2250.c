@@ -1,5 +1,5 @@
 /* Stand-in for the capture board's driver library (mid2250), which is a device's DLL and cannot be
-   had here. It emulates one board, index 0, with no video: it keeps the state that the form sets,
+   had here. It emulates one board, index 0, with no video: it checks the board and the source,
    creates an empty file for a recording, hands out grey frames while streaming, and appends each
    call with its result to the file that MID2250_LOG names (else to stderr). Built by gcc into
    libmid2250.so, which Mono loads for Lib "mid2250" through LD_LIBRARY_PATH. */
@@ -20,11 +20,8 @@ typedef struct {
     int32_t biCompression, biSizeImage, biXPelsPerMeter, biYPelsPerMeter, biClrUsed, biClrImportant;
 } BITMAPINFOHEADER;
 
-static int opened, streaming, source;
+static int opened, streaming;
 static FILE *recording;
-static int overlay_idx;
-static POINT overlay_pnt;
-static char overlay_text[96];
 
 /* Appends "call = result" to the log and returns result. */
 static int logged(int result, const char *format, ...)
@@ -56,7 +53,6 @@ int SN_Open(void)
 {
     stop_all();
     opened = 1;
-    source = 0;
     return logged(0, "SN_Open()");
 }
 
@@ -71,8 +67,6 @@ int SN_Close(void)
 int SN_SetSource(int Source, int board)
 {
     int result = ready(board) && Source >= 0 && Source < SOURCE_NUM ? 0 : -1;
-    if (result == 0)
-        source = Source;
     return logged(result, "SN_SetSource(%d, %d)", Source, board);
 }
 
@@ -143,12 +137,6 @@ int SN_GetFrame(int inSize, unsigned char *pFrame, BITMAPINFOHEADER *pBMI, int t
 
 int SN_SetOverlayText(int idx, POINT *pnt, OVERLAYTEXT *ovl, int bEnable, int bUpdate, int board)
 {
-    int result = ready(board) ? 0 : -1;
-    if (result == 0) {
-        overlay_idx = idx;
-        overlay_pnt = *pnt;
-        snprintf(overlay_text, sizeof overlay_text, "%.95s", ovl->szText);
-    }
-    return logged(result, "SN_SetOverlayText(%d, %d, %d, \"%.95s\", %d, %d, %d)",
+    return logged(ready(board) ? 0 : -1, "SN_SetOverlayText(%d, %d, %d, \"%.95s\", %d, %d, %d)",
                   idx, pnt->X, pnt->Y, ovl->szText, bEnable, bUpdate, board);
 }
